@@ -19,7 +19,7 @@ Public Class Form1
 
   ''' <summary>
   ''' This is the default output page for conversions. It is replaced by the opened file's path
-  ''' when an HTML page is opened.
+  ''' when an HTML page is opened, and set back by the next conversion.
   ''' </summary>
   Dim sMyFilePathAndFilename As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\VCADDViewer\MyLastSVGFile.html"
   Dim sOrigFileString As String
@@ -60,9 +60,9 @@ Public Class Form1
 
   Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-    Dim img1 As System.Drawing.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\ACB1.ico")
-    Dim img2 As System.Drawing.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\Color.ico")
-    Dim img3 As System.Drawing.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\WhiteBG5.ico")
+    Dim img1 As System.Drawing.Image = System.Drawing.Image.FromFile(Path.Combine(Application.StartupPath, "ACB1.ico"))
+    Dim img2 As System.Drawing.Image = System.Drawing.Image.FromFile(Path.Combine(Application.StartupPath, "Color.ico"))
+    Dim img3 As System.Drawing.Image = System.Drawing.Image.FromFile(Path.Combine(Application.StartupPath, "WhiteBG5.ico"))
     Me.ImageList1.Images.Add(img1)
     Me.ImageList1.Images.Add(img2)
     Me.ImageList1.Images.Add(img3)
@@ -216,6 +216,7 @@ Public Class Form1
               If Not System.IO.Directory.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\VCADDViewer") Then
                 System.IO.Directory.CreateDirectory(System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\VCADDViewer")
               End If
+              sMyFilePathAndFilename = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\VCADDViewer\MyLastSVGFile.html"
               ' Any return from 0 to 255 counts as success and is kept in iBkGnd. 501-599, 600
               ' and 701-799 are the converter's error ranges.
               iBkGnd = (CreateSVG_XML(sCurFilePathAndName, sMyFilePathAndFilename, Val(tbLW.Text), dpSVGSize.x, dpSVGSize.y, Me.bExplodeVector, iWorld))
@@ -258,8 +259,8 @@ Public Class Form1
           sCurFileName = My.Computer.FileSystem.GetFileInfo(sCurFilePathAndName).Name
 
           Me.bSettingOrig = True
-          ' From here on the colour toggles rewrite the opened HTML file itself, because every
-          ' toggle writes to sMyFilePathAndFilename.
+          ' Until the next conversion the colour toggles rewrite the opened HTML file itself,
+          ' because every toggle writes to sMyFilePathAndFilename.
           sMyFilePathAndFilename = sCurFilePathAndName
           Me.WebBrowser1.Navigate(sCurFilePathAndName)
           Me.Text = "Convert/View VCD to HTML/SVG: " & sCurFileName
@@ -358,13 +359,14 @@ Public Class Form1
 
   Private Sub PrintToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripButton.Click
     If sCurFilePath <> "" Then
-      bProcessingPrint = True
       ' The white background is switched on before printing; that toggle triggers the reload
-      ' handled in DocumentCompleted.
+      ' whose DocumentCompleted shows the preview. A page already white is previewed at once.
       If Me.ToolStripButton1.Text = "White Background" Then
+        bProcessingPrint = True
         Me.ToolStripButton1.PerformClick()
+      Else
+        Me.WebBrowser1.ShowPrintPreviewDialog()
       End If
-      Me.WebBrowser1.ShowPrintPreviewDialog()
     End If
   End Sub
 
