@@ -161,18 +161,19 @@ Public Class Form1Tests
     Using f As New Form1
       f.Show()
       Open(f, Plan)
-      Dim answers As New Dialogs
-      ' The page was made to fit 95% of the window, less 5 pixels: fitting it to the window
-      ' zooms in by about a twentieth.
-      f.ToolStripButton7.PerformClick()
-      Dim iFit As Integer = Field("InitialZoom").GetValue(f)
-      Assert.InRange(iFit, 101, 110)
-      f.ToolStripButton4.PerformClick()
-      Assert.Equal(iFit + 10, Field("InitialZoom").GetValue(f))
-      f.ToolStripButton6.PerformClick()
-      f.ToolStripButton6.PerformClick()
-      Assert.Equal(iFit - 10, Field("InitialZoom").GetValue(f))
-      answers.Dispose()
+      ' Mono's WebBrowser refuses the zoom command; its messages are answered.
+      Using New Dialogs
+        ' The page was made to fit 95% of the window, less 5 pixels: fitting it to the window
+        ' zooms in by about a twentieth.
+        f.ToolStripButton7.PerformClick()
+        Dim iFit As Integer = Field("InitialZoom").GetValue(f)
+        Assert.InRange(iFit, 101, 110)
+        f.ToolStripButton4.PerformClick()
+        Assert.Equal(iFit + 10, Field("InitialZoom").GetValue(f))
+        f.ToolStripButton6.PerformClick()
+        f.ToolStripButton6.PerformClick()
+        Assert.Equal(iFit - 10, Field("InitialZoom").GetValue(f))
+      End Using
     End Using
   End Sub
 

@@ -36,13 +36,14 @@ static void local_path(const char *in, char *out)
   snprintf(out, PATH_SIZE, "%s", buf[0] == '/' ? "/" : "");
   for (char *part = strtok(buf, "/"); part; part = strtok(NULL, "/")) {
     size_t len = strlen(out);
-    snprintf(out + len, PATH_SIZE - len, "%s%s", len && out[len - 1] != '/' ? "/" : "", part);
+    const char *sep = len && out[len - 1] != '/' ? "/" : "";
+    snprintf(out + len, PATH_SIZE - len, "%s%s", sep, part);
     if (stat(out, &st) == 0) continue;
     out[len] = 0;
     DIR *dir = opendir(len ? out : ".");
     struct dirent *entry = NULL;
     while (dir && (entry = readdir(dir)) && strcasecmp(entry->d_name, part) != 0) {}
-    snprintf(out + len, PATH_SIZE - len, "%s%s", len && out[len - 1] != '/' ? "/" : "", entry ? entry->d_name : part);
+    snprintf(out + len, PATH_SIZE - len, "%s%s", sep, entry ? entry->d_name : part);
     if (dir) closedir(dir);
   }
 }
