@@ -38,7 +38,7 @@ Public Class Form1
   ''' <summary>
   ''' Declare passes these String arguments as ANSI by default.
   ''' </summary>
-  Public Declare Function CreateSVG_XML Lib "VCDtoSVG.dll" (ByVal sFileOpenPath As String, ByVal sFileSavePath As String, ByVal dLineWeight As Double, ByVal dSizeX As Double, ByVal dSizeY As Double, ByVal bExplode As Boolean, ByVal iWorld As Long) As Integer
+  Public Declare Function CreateSVG_XML Lib "VCDtoSVG.dll" (ByVal sFileOpenPath As String, ByVal sFileSavePath As String, ByVal dLineWeight As Double, ByVal dSizeX As Double, ByVal dSizeY As Double, ByVal bExplode As Boolean, ByVal iWorld As Integer) As Integer
   Public Declare Function InitVCADD Lib "VCDtoSVG.dll" (ByVal iWorld As Integer, ByVal sVCPath As String, ByVal iVer As Integer) As Integer
   Public Declare Function SetBgColorToWhite Lib "VCDtoSVG.dll" (ByVal sFileSavePath As String) As Integer
   Public Declare Function SetBgColorToVCD Lib "VCDtoSVG.dll" (ByVal sFileSavePath As String) As Integer
@@ -244,6 +244,7 @@ Public Class Form1
               ' This is set after every conversion attempt, whatever the result, so the next
               ' open does not call StartVCADD again.
               Me.StatusBar.Text = "Status: Visual CADD Loaded"
+              myCanvas.Dispose()
             End Using
           End If
         ElseIf sCurFilePathAndName.Contains(".html") Then
@@ -392,11 +393,12 @@ Public Class Form1
         End If
         Dim sFilePath As String = sCurFilePath & "\" & sCurFileName
         ' sFilePath is passed ByRef, so a name picked in the save dialog replaces it before it
-        ' is added to the clipboard list.
-        WriteTextStringToFile(sFilePath, Me.WebBrowser1.DocumentText, True)
-        Dim ar As New ArrayList
-        ar.Add(sFilePath)
-        ClipboardCopyFiles(ar)
+        ' is added to the clipboard list. A cancelled or failed save adds nothing.
+        If WriteTextStringToFile(sFilePath, Me.WebBrowser1.DocumentText, True) Then
+          Dim ar As New ArrayList
+          ar.Add(sFilePath)
+          ClipboardCopyFiles(ar)
+        End If
       Catch ex As Exception
         MsgBox(ex.Source & " : " & ex.Message)
       End Try

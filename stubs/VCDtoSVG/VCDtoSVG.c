@@ -107,7 +107,7 @@ int InitVCADD(int iWorld, const char *sVCPath, int iVer)
 }
 
 int CreateSVG_XML(const char *sFileOpenPath, const char *sFileSavePath, double dLineWeight, double dSizeX,
-                  double dSizeY, int bExplode, long long iWorld)
+                  double dSizeY, int bExplode, int iWorld)
 {
   if (!initialised) return 501;
   FILE *in = open_file(sFileOpenPath, "r");
