@@ -321,19 +321,19 @@ Public Class Form1
   Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
     ' It runs only once a document has been shown, because Load clears DocumentText first.
     If Me.WebBrowser1.DocumentText <> "" Then
-      Dim dpDialogResults As AppVariables.POINT2D
-      dpDialogResults.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
-      dpDialogResults.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
+      Dim dpViewSize As AppVariables.POINT2D
+      dpViewSize.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
+      dpViewSize.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
       Dim iSVGSizeX As Integer
       Dim iSVGSizeY As Integer
       iSVGSizeX = GetSVGSizeX(sMyFilePathAndFilename)
       iSVGSizeY = GetSVGSizeY(sMyFilePathAndFilename)
       ' This is the same fit-to-window calculation as in DocumentCompleted, applied to the new
       ' window size.
-      If iSVGSizeX / dpDialogResults.x < iSVGSizeY / dpDialogResults.y Then
-        InitialZoom = dpDialogResults.y / iSVGSizeY * 100
+      If iSVGSizeX / dpViewSize.x < iSVGSizeY / dpViewSize.y Then
+        InitialZoom = dpViewSize.y / iSVGSizeY * 100
       Else
-        InitialZoom = dpDialogResults.x / iSVGSizeX * 100
+        InitialZoom = dpViewSize.x / iSVGSizeX * 100
       End If
       Call PerformZoom(InitialZoom)
     End If
@@ -341,17 +341,17 @@ Public Class Form1
 
   Private Sub ToolStripButton7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
     If sCurFilePath <> "" Then
-      Dim dpDialogResults As AppVariables.POINT2D
-      dpDialogResults.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
-      dpDialogResults.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
+      Dim dpViewSize As AppVariables.POINT2D
+      dpViewSize.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
+      dpViewSize.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
       Dim iSVGSizeX As Integer
       Dim iSVGSizeY As Integer
       iSVGSizeX = GetSVGSizeX(sMyFilePathAndFilename)
       iSVGSizeY = GetSVGSizeY(sMyFilePathAndFilename)
-      If iSVGSizeX / dpDialogResults.x < iSVGSizeY / dpDialogResults.y Then
-        InitialZoom = dpDialogResults.y / iSVGSizeY * 100
+      If iSVGSizeX / dpViewSize.x < iSVGSizeY / dpViewSize.y Then
+        InitialZoom = dpViewSize.y / iSVGSizeY * 100
       Else
-        InitialZoom = dpDialogResults.x / iSVGSizeX * 100
+        InitialZoom = dpViewSize.x / iSVGSizeX * 100
       End If
       Call PerformZoom(InitialZoom)
     End If
@@ -487,9 +487,9 @@ Public Class Form1
       ' bSettingOrig marks.
       sOrigFileString = Me.WebBrowser1.DocumentText
       bSettingOrig = False
-      Dim dpDialogResults As AppVariables.POINT2D
-      dpDialogResults.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
-      dpDialogResults.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
+      Dim dpViewSize As AppVariables.POINT2D
+      dpViewSize.x = Me.WebBrowser1.Width - SystemInformation.VerticalScrollBarWidth - 5
+      dpViewSize.y = Me.WebBrowser1.Height - SystemInformation.HorizontalScrollBarHeight - 5
       Dim iSVGSizeX As Integer
       Dim iSVGSizeY As Integer
       iSVGSizeX = GetSVGSizeX(sMyFilePathAndFilename)
@@ -497,10 +497,10 @@ Public Class Form1
       ' The fit uses the axis with the larger SVG-to-viewport ratio. For a 1000x500 viewport and
       ' a 2000x500 SVG, the ratios are 2 and 1, so the zoom is 1000/2000*100 = 50. The result is
       ' rounded to a whole percent when stored in the Integer.
-      If iSVGSizeX / dpDialogResults.x < iSVGSizeY / dpDialogResults.y Then
-        InitialZoom = dpDialogResults.y / iSVGSizeY * 100
+      If iSVGSizeX / dpViewSize.x < iSVGSizeY / dpViewSize.y Then
+        InitialZoom = dpViewSize.y / iSVGSizeY * 100
       Else
-        InitialZoom = dpDialogResults.x / iSVGSizeX * 100
+        InitialZoom = dpViewSize.x / iSVGSizeX * 100
       End If
       Call PerformZoom(InitialZoom)
     ElseIf bProcessingPrint Then
@@ -510,13 +510,13 @@ Public Class Form1
 
   End Sub
 
-  Public Function WriteTextStringToFile(ByRef sFilePath As String, ByVal sText As String, ByVal dCheckForExists As Boolean) As Boolean
+  Public Function WriteTextStringToFile(ByRef sFilePath As String, ByVal sText As String, ByVal bCheckForExists As Boolean) As Boolean
     Try
       Dim bIsOk As Boolean = True
       ' With checking on, the user may overwrite, choose another name, or cancel; cancel makes
       ' the function return False. With checking off, an existing file is deleted without
       ' asking.
-      If dCheckForExists Then
+      If bCheckForExists Then
         Dim iLoop As Integer = 0
         If System.IO.File.Exists(sFilePath) Then
           If MsgBoxResult.Yes = MsgBox(sFilePath & vbCrLf & vbCrLf & "A File by this Name Already Exists. Overwrite?", MsgBoxStyle.YesNo, "Overwrite?") Then
