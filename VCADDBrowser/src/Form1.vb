@@ -106,7 +106,7 @@ Public Class Form1
       If rArgs.Count > 0 Then
         ' Only an argument ending in lowercase ".html" is handled. Any other argument skips
         ' StartVCADD and does not open a file.
-        If rArgs(0).ToString.EndsWith(".html") Then
+        If rArgs(0).EndsWith(".html") Then
           bSettingOrig = True
           Me.WebBrowser1.Navigate(rArgs(0))
           ' This expects a full path containing a backslash; the folder and name are split at
@@ -131,7 +131,7 @@ Public Class Form1
           Me.ToolStripLabel2.Visible = False
         End If
       Else
-        Dim iRet As Integer = StartVCADD(iWorld, AppVariables.sGetCurrdir)
+        StartVCADD(iWorld, AppVariables.sGetCurrdir)
       End If
     End Using
 
@@ -219,7 +219,7 @@ Public Class Form1
               sMyFilePathAndFilename = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\VCADDViewer\MyLastSVGFile.html"
               ' Any return from 0 to 255 counts as success and is kept in iBkGnd. 501-599, 600
               ' and 701-799 are the converter's error ranges.
-              iBkGnd = (CreateSVG_XML(sCurFilePathAndName, sMyFilePathAndFilename, Val(tbLW.Text), dpSVGSize.x, dpSVGSize.y, Me.bExplodeVector, iWorld))
+              iBkGnd = CreateSVG_XML(sCurFilePathAndName, sMyFilePathAndFilename, Val(tbLW.Text), dpSVGSize.x, dpSVGSize.y, Me.bExplodeVector, iWorld)
               Select Case iBkGnd
                 Case 0 To 255
                   ' Always a success
@@ -285,10 +285,7 @@ Public Class Form1
 
   Public Sub PerformZoom(ByVal Value As Integer)
     Try
-      Dim FieldDoc As Object = Nothing
-      Dim ADocument As Object = Nothing
-
-      ADocument = Me.WebBrowser1.ActiveXInstance
+      Dim ADocument As Object = Me.WebBrowser1.ActiveXInstance
 
       ' The value is a zoom percentage for the browser's optical zoom command. Any failure is
       ' reported in a message box.
@@ -517,7 +514,6 @@ Public Class Form1
       ' the function return False. With checking off, an existing file is deleted without
       ' asking.
       If bCheckForExists Then
-        Dim iLoop As Integer = 0
         If System.IO.File.Exists(sFilePath) Then
           If MsgBoxResult.Yes = MsgBox(sFilePath & vbCrLf & vbCrLf & "A File by this Name Already Exists. Overwrite?", MsgBoxStyle.YesNo, "Overwrite?") Then
             System.IO.File.Delete(sFilePath)
